@@ -1,0 +1,190 @@
+' Part of the HomegearLib stand-in (also compiled into the stand-in server): XML-RPC over HTTP,
+' the wire format Homegear speaks. Values: Integer, Boolean, String, Double, Nothing (nil),
+' Object() (array) and Dictionary(Of String, Object) (struct, members kept in order).
+Imports System.Globalization
+Imports System.IO
+Imports System.Net
+Imports System.Text
+Imports System.Threading
+Imports System.Xml.Linq
+
+Friend Class XmlRpcFault
+    Inherits Exception
+    Public ReadOnly Code As Integer
+    Public Sub New(ByVal code As Integer, ByVal message As String)
+        MyBase.New(message)
+        Me.Code = code
+    End Sub
+End Class
+
+Friend Module XmlRpc
+
+    Public Function EncodeValue(ByVal value As Object) As XElement
+        Dim inner As Object
+        If value Is Nothing Then
+            inner = New XElement("nil")
+        ElseIf TypeOf value Is Boolean Then
+            inner = New XElement("boolean", If(CBool(value), "1", "0"))
+        ElseIf TypeOf value Is Integer OrElse TypeOf value Is Short OrElse TypeOf value Is Byte Then
+            inner = New XElement("i4", CInt(value).ToString(CultureInfo.InvariantCulture))
+        ElseIf TypeOf value Is Double OrElse TypeOf value Is Single OrElse TypeOf value Is Decimal Then
+            inner = New XElement("double", CDbl(value).ToString("R", CultureInfo.InvariantCulture))
+        ElseIf TypeOf value Is String Then
+            inner = New XElement("string", CStr(value))
+        ElseIf TypeOf value Is IDictionary(Of String, Object) Then
+            Dim s As New XElement("struct")
+            For Each kv In CType(value, IDictionary(Of String, Object))
+                s.Add(New XElement("member", New XElement("name", kv.Key), EncodeValue(kv.Value)))
+            Next
+            inner = s
+        ElseIf TypeOf value Is IEnumerable Then
+            Dim d As New XElement("data")
+            For Each item As Object In CType(value, IEnumerable)
+                d.Add(EncodeValue(item))
+            Next
+            inner = New XElement("array", d)
+        Else
+            inner = New XElement("string", value.ToString())
+        End If
+        Return New XElement("value", inner)
+    End Function
+
+    Public Function DecodeValue(ByVal value As XElement) As Object
+        Dim inner As XElement = value.Elements().FirstOrDefault()
+        If inner Is Nothing Then Return value.Value
+        Select Case inner.Name.LocalName
+            Case "nil"
+                Return Nothing
+            Case "boolean"
+                Return inner.Value.Trim() = "1" OrElse inner.Value.Trim().ToLowerInvariant() = "true"
+            Case "i4", "int", "i8"
+                Return Integer.Parse(inner.Value.Trim(), CultureInfo.InvariantCulture)
+            Case "double"
+                Return Double.Parse(inner.Value.Trim(), CultureInfo.InvariantCulture)
+            Case "struct"
+                Dim d As New Dictionary(Of String, Object)
+                For Each m As XElement In inner.Elements("member")
+                    d(m.Element("name").Value) = DecodeValue(m.Element("value"))
+                Next
+                Return d
+            Case "array"
+                Return inner.Element("data").Elements("value").Select(Function(v) DecodeValue(v)).ToArray()
+            Case Else
+                Return inner.Value
+        End Select
+    End Function
+
+    Public Function EncodeCall(ByVal method As String, ByVal params As Object()) As String
+        Dim p As New XElement("params")
+        For Each v As Object In params
+            p.Add(New XElement("param", EncodeValue(v)))
+        Next
+        Return New XDocument(New XElement("methodCall", New XElement("methodName", method), p)).ToString()
+    End Function
+
+    Public Function DecodeCall(ByVal xml As String, ByRef method As String) As Object()
+        Dim root As XElement = XDocument.Parse(xml).Root
+        method = root.Element("methodName").Value.Trim()
+        If root.Element("params") Is Nothing Then Return New Object() {}
+        Return root.Element("params").Elements("param").Select(Function(p) DecodeValue(p.Element("value"))).ToArray()
+    End Function
+
+    Public Function EncodeResponse(ByVal value As Object) As String
+        Return New XDocument(New XElement("methodResponse", New XElement("params", New XElement("param", EncodeValue(value))))).ToString()
+    End Function
+
+    Public Function EncodeFault(ByVal code As Integer, ByVal message As String) As String
+        Dim s As New Dictionary(Of String, Object) From {{"faultCode", code}, {"faultString", message}}
+        Return New XDocument(New XElement("methodResponse", New XElement("fault", EncodeValue(s)))).ToString()
+    End Function
+
+    ''' <summary>Returns the result, or throws XmlRpcFault when the answer is a fault.</summary>
+    Public Function DecodeResponse(ByVal xml As String) As Object
+        Dim root As XElement = XDocument.Parse(xml).Root
+        If root.Element("fault") IsNot Nothing Then
+            Dim f = CType(DecodeValue(root.Element("fault").Element("value")), Dictionary(Of String, Object))
+            Throw New XmlRpcFault(CInt(f("faultCode")), CStr(f("faultString")))
+        End If
+        Return DecodeValue(root.Element("params").Element("param").Element("value"))
+    End Function
+
+    ''' <summary>Sends one call to url (http://host:port/) and returns its result.</summary>
+    Public Function Invoke(ByVal url As String, ByVal method As String, ParamArray params() As Object) As Object
+        Dim request As HttpWebRequest = CType(WebRequest.Create(url), HttpWebRequest)
+        request.Method = "POST"
+        request.ContentType = "text/xml"
+        request.Timeout = 15000
+        request.KeepAlive = False
+        request.Proxy = Nothing
+        Dim body As Byte() = Encoding.UTF8.GetBytes(EncodeCall(method, params))
+        request.ContentLength = body.Length
+        Using s As Stream = request.GetRequestStream()
+            s.Write(body, 0, body.Length)
+        End Using
+        Using response As WebResponse = request.GetResponse(), r As New StreamReader(response.GetResponseStream(), Encoding.UTF8)
+            Return DecodeResponse(r.ReadToEnd())
+        End Using
+    End Function
+End Module
+
+''' <summary>
+''' Answers XML-RPC calls on http://ip:port/, each request on a thread of its own. The handler gets
+''' the method name and the parameters; an exception it throws goes back as a fault.
+''' </summary>
+Friend Class XmlRpcListener
+    Private ReadOnly mListener As New HttpListener()
+    Private ReadOnly mHandler As Func(Of String, Object(), Object)
+
+    Public Sub New(ByVal ip As String, ByVal port As Integer, ByVal handler As Func(Of String, Object(), Object))
+        mHandler = handler
+        Dim host As String = If(ip = "" OrElse ip = "0.0.0.0", "*", ip)
+        mListener.Prefixes.Add("http://" & host & ":" & port.ToString() & "/")
+        mListener.Start()
+        Dim t As New Thread(AddressOf Listen)
+        t.IsBackground = True
+        t.Start()
+    End Sub
+
+    Private Sub Listen()
+        While mListener.IsListening
+            Try
+                Dim context As HttpListenerContext = mListener.GetContext()
+                ThreadPool.QueueUserWorkItem(Sub() Answer(context))
+            Catch ex As Exception
+                Exit While
+            End Try
+        End While
+    End Sub
+
+    Private Sub Answer(ByVal context As HttpListenerContext)
+        Dim reply As String
+        Try
+            Dim method As String = Nothing
+            Dim params As Object()
+            Using r As New StreamReader(context.Request.InputStream, Encoding.UTF8)
+                params = XmlRpc.DecodeCall(r.ReadToEnd(), method)
+            End Using
+            reply = XmlRpc.EncodeResponse(mHandler(method, params))
+        Catch fault As XmlRpcFault
+            reply = XmlRpc.EncodeFault(fault.Code, fault.Message)
+        Catch ex As Exception
+            reply = XmlRpc.EncodeFault(-1, ex.Message)
+        End Try
+        Try
+            Dim body As Byte() = Encoding.UTF8.GetBytes(reply)
+            context.Response.ContentType = "text/xml"
+            context.Response.ContentLength64 = body.Length
+            context.Response.OutputStream.Write(body, 0, body.Length)
+            context.Response.Close()
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Public Sub [Stop]()
+        Try
+            mListener.Stop()
+            mListener.Close()
+        Catch ex As Exception
+        End Try
+    End Sub
+End Class
