@@ -103,11 +103,11 @@ Public Class frm_DeviceEditChannels
 
 
             Select Case tCurrentChannel.Direction
-                Case ChannelDirection.Sender
+                Case HomegearLib.ChannelDirection.Sender
                     channelDirection = "Sender"
-                Case ChannelDirection.Receiver
+                Case HomegearLib.ChannelDirection.Receiver
                     channelDirection = "Empfänger"
-                Case ChannelDirection.None
+                Case HomegearLib.ChannelDirection.None
                     channelDirection = "keine"
             End Select
 
