@@ -69,7 +69,7 @@ Public Class Homegear
         Try
             Rpc.StartListener()
             Rpc.Invoke("init", Rpc.CallbackUrl, "HomegearKickstart")
-            Reload()
+            Load()
         Catch ex As Exception
             If Not mDisposed Then RaiseEvent ConnectError(Me, ex.Message, ex.StackTrace)
             Return
@@ -101,8 +101,14 @@ Public Class Homegear
         End Get
     End Property
 
-    ''' <summary>Loads everything into new collections, then swaps them in.</summary>
+    ''' <summary>Loads everything again and raises Reloaded.</summary>
     Public Sub Reload()
+        Load()
+        If Not mDisposed Then RaiseEvent Reloaded(Me)
+    End Sub
+
+    ''' <summary>Loads everything into new collections, then swaps them in.</summary>
+    Private Sub Load()
         Dim interfaces As New Interfaces
         For Each s As Dictionary(Of String, Object) In CType(Rpc.Invoke("listInterfaces"), Object())
             interfaces.Add(CStr(s("ID")), New [Interface](CStr(s("ID")), CStr(Member(s, "TYPE"))))
