@@ -21,7 +21,8 @@ Public Class ConnectionTests
     'Wie Reconnect: die Werte stehen in My.Settings (nur im Speicher, nicht gespeichert) und Connect speichert nicht
     Private Shared Function Verbinden(ByVal nPort As Integer) As frmMain
         Dim f As New frmMain()
-        Dim h As IntPtr = f.Handle
+        'Die Listen brauchen eigene Handles, damit InvokeRequired die Aktualisierung auf diesen Thread holt
+        Dim h As IntPtr = f.Handle, h1 As IntPtr = f.lvDevices.Handle, h2 As IntPtr = f.lvSysVar.Handle
         With Global.HomegearKickstart.My.MySettings.Default
             .HomegearIP = "127.0.0.1"
             .HomgearPort = nPort
@@ -122,6 +123,25 @@ Public Class ConnectionTests
         Check.IsTrue(d.Gesehen(0).StartsWith("Fehler: Fehler beim Verbinden mit Homegear:"), d.Gesehen(0))
         Check.IsTrue(d.Gesehen(1).StartsWith("Homegear Verbindung:"), "Verbindungsdialog: " & d.Gesehen(1))
         Check.IsTrue(bGeschlossen Or f.IsDisposed, "Abbrechen schließt das Hauptfenster")
+    End Sub
+
+    Public Sub TestCloseShowsWaitPanelAndReleasesCallbackPort()
+        Using srv = StandInServer.Start()
+            Dim f As frmMain = Verbinden(srv.Port)
+            Dim nCallbackPort As Integer = Global.HomegearKickstart.My.MySettings.Default.CallbackPort
+            Check.IsTrue(Warten(Function() f.lvDevices.Items.Count = 3), "Liste nicht geladen")
+            Schliessen(f)
+            Check.Equal("Trenne Verbindung zum Homegear Server", f.lblAction.Text, "Warte-Panel beim Schließen")
+            Dim bFrei As Boolean = False
+            Using c As New TcpClient()
+                Try
+                    c.Connect(IPAddress.Loopback, nCallbackPort)
+                Catch ex As SocketException
+                    bFrei = True
+                End Try
+            End Using
+            Check.IsTrue(bFrei, "Callback-Port nach dem Schließen noch belegt")
+        End Using
     End Sub
 
 End Class
