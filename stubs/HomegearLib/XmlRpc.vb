@@ -25,9 +25,9 @@ Friend Module XmlRpc
             inner = New XElement("nil")
         ElseIf TypeOf value Is Boolean Then
             inner = New XElement("boolean", If(CBool(value), "1", "0"))
-        ElseIf TypeOf value Is Integer OrElse TypeOf value Is Short OrElse TypeOf value Is Byte Then
+        ElseIf TypeOf value Is Integer Then
             inner = New XElement("i4", CInt(value).ToString(CultureInfo.InvariantCulture))
-        ElseIf TypeOf value Is Double OrElse TypeOf value Is Single OrElse TypeOf value Is Decimal Then
+        ElseIf TypeOf value Is Double Then
             inner = New XElement("double", CDbl(value).ToString("R", CultureInfo.InvariantCulture))
         ElseIf TypeOf value Is String Then
             inner = New XElement("string", CStr(value))
@@ -130,15 +130,16 @@ End Module
 ''' <summary>
 ''' Answers XML-RPC calls on http://ip:port/, each request on a thread of its own. The handler gets
 ''' the method name and the parameters; an exception it throws goes back as a fault.
+''' A TcpListener, not HttpListener: Mono's HttpListener refuses (400) a request whose Host header
+''' names the machine otherwise than its prefix, and a call may come by any name (host name, localhost).
 ''' </summary>
 Friend Class XmlRpcListener
-    Private ReadOnly mListener As New HttpListener()
+    Private ReadOnly mListener As Sockets.TcpListener
     Private ReadOnly mHandler As Func(Of String, Object(), Object)
 
     Public Sub New(ByVal ip As String, ByVal port As Integer, ByVal handler As Func(Of String, Object(), Object))
         mHandler = handler
-        Dim host As String = If(ip = "" OrElse ip = "0.0.0.0", "*", ip)
-        mListener.Prefixes.Add("http://" & host & ":" & port.ToString() & "/")
+        mListener = New Sockets.TcpListener(If(ip = "", IPAddress.Any, Dns.GetHostAddresses(ip)(0)), port)
         mListener.Start()
         Dim t As New Thread(AddressOf Listen)
         t.IsBackground = True
@@ -146,24 +147,22 @@ Friend Class XmlRpcListener
     End Sub
 
     Private Sub Listen()
-        While mListener.IsListening
+        While True
             Try
-                Dim context As HttpListenerContext = mListener.GetContext()
-                ThreadPool.QueueUserWorkItem(Sub() Answer(context))
+                Dim client As Sockets.TcpClient = mListener.AcceptTcpClient()
+                ThreadPool.QueueUserWorkItem(Sub() Answer(client))
             Catch ex As Exception
                 Exit While
             End Try
         End While
     End Sub
 
-    Private Sub Answer(ByVal context As HttpListenerContext)
+    Private Sub Answer(ByVal client As Sockets.TcpClient)
+        Dim stream As Sockets.NetworkStream = client.GetStream()
         Dim reply As String
         Try
             Dim method As String = Nothing
-            Dim params As Object()
-            Using r As New StreamReader(context.Request.InputStream, Encoding.UTF8)
-                params = XmlRpc.DecodeCall(r.ReadToEnd(), method)
-            End Using
+            Dim params As Object() = XmlRpc.DecodeCall(ReadRequest(stream), method)
             reply = XmlRpc.EncodeResponse(mHandler(method, params))
         Catch fault As XmlRpcFault
             reply = XmlRpc.EncodeFault(fault.Code, fault.Message)
@@ -172,19 +171,44 @@ Friend Class XmlRpcListener
         End Try
         Try
             Dim body As Byte() = Encoding.UTF8.GetBytes(reply)
-            context.Response.ContentType = "text/xml"
-            context.Response.ContentLength64 = body.Length
-            context.Response.OutputStream.Write(body, 0, body.Length)
-            context.Response.Close()
+            Dim head As Byte() = Encoding.ASCII.GetBytes("HTTP/1.1 200 OK" & vbCrLf & "Content-Type: text/xml" & vbCrLf &
+                                                          "Content-Length: " & body.Length.ToString() & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
+            stream.Write(head, 0, head.Length)
+            stream.Write(body, 0, body.Length)
+            client.Close()
         Catch ex As Exception
         End Try
     End Sub
 
+    ''' <summary>Reads the header up to the blank line, answers "100 Continue" where the caller waits for it, and returns the body (Content-Length bytes of UTF-8).</summary>
+    Private Shared Function ReadRequest(ByVal stream As Stream) As String
+        Dim head As New StringBuilder()
+        Do Until head.ToString().EndsWith(vbCrLf & vbCrLf)
+            Dim b As Integer = stream.ReadByte()
+            If b < 0 Then Throw New IOException("Connection closed.")
+            head.Append(ChrW(b))
+        Loop
+        Dim length As Integer = 0
+        For Each line As String In head.ToString().Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+            Dim field As String() = line.Split(New Char() {":"c}, 2)
+            If field.Length < 2 Then Continue For
+            If field(0).Trim().Equals("Content-Length", StringComparison.OrdinalIgnoreCase) Then length = Integer.Parse(field(1).Trim())
+            If field(0).Trim().Equals("Expect", StringComparison.OrdinalIgnoreCase) Then
+                Dim go As Byte() = Encoding.ASCII.GetBytes("HTTP/1.1 100 Continue" & vbCrLf & vbCrLf)
+                stream.Write(go, 0, go.Length)
+            End If
+        Next
+        Dim body(length - 1) As Byte
+        Dim read As Integer = 0
+        Do While read < length
+            Dim n As Integer = stream.Read(body, read, length - read)
+            If n = 0 Then Throw New IOException("Connection closed.")
+            read += n
+        Loop
+        Return Encoding.UTF8.GetString(body)
+    End Function
+
     Public Sub [Stop]()
-        Try
-            mListener.Stop()
-            mListener.Close()
-        Catch ex As Exception
-        End Try
+        mListener.Stop()
     End Sub
 End Class

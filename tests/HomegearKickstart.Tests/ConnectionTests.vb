@@ -18,15 +18,16 @@ Public Class ConnectionTests
         l.Stop()
     End Function
 
-    'Wie Reconnect: die Werte stehen in My.Settings (nur im Speicher, nicht gespeichert) und Connect speichert nicht
-    Private Shared Function Verbinden(ByVal nPort As Integer) As frmMain
+    'Wie Reconnect: die Werte stehen in My.Settings (nur im Speicher, nicht gespeichert) und Connect speichert nicht;
+    'sName: wie Server und Rückruf angesprochen werden (Callback-IP bleibt 127.0.0.1)
+    Friend Shared Function Verbinden(ByVal nPort As Integer, Optional ByVal sName As String = "127.0.0.1") As frmMain
         Dim f As New frmMain()
         'Die Listen brauchen eigene Handles, damit InvokeRequired die Aktualisierung auf diesen Thread holt
         Dim h As IntPtr = f.Handle, h1 As IntPtr = f.lvDevices.Handle, h2 As IntPtr = f.lvSysVar.Handle
         With Global.HomegearKickstart.My.MySettings.Default
-            .HomegearIP = "127.0.0.1"
+            .HomegearIP = sName
             .HomgearPort = nPort
-            .CallbackHostname = "127.0.0.1"
+            .CallbackHostname = sName
             .CallbackIP = "127.0.0.1"
             .CallbackPort = FreierPort()
             GetType(frmMain).GetMethod("Connect", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {.HomegearIP, .HomgearPort, .CallbackHostname, .CallbackIP, .CallbackPort, False})
@@ -35,7 +36,7 @@ Public Class ConnectionTests
     End Function
 
     'Lässt die Nachrichten laufen, bis die Bedingung gilt (höchstens 15 s)
-    Private Shared Function Warten(ByVal bedingung As Func(Of Boolean)) As Boolean
+    Friend Shared Function Warten(ByVal bedingung As Func(Of Boolean)) As Boolean
         Dim sw As Stopwatch = Stopwatch.StartNew()
         Do Until bedingung()
             If sw.ElapsedMilliseconds > 15000 Then Return False
@@ -45,13 +46,13 @@ Public Class ConnectionTests
         Return True
     End Function
 
-    Private Shared Function Zelle(ByVal lv As ListView, ByVal sKey As String, ByVal nSpalte As Integer) As String
+    Friend Shared Function Zelle(ByVal lv As ListView, ByVal sKey As String, ByVal nSpalte As Integer) As String
         If Not lv.Items.ContainsKey(sKey) Then Return "(fehlt: " & sKey & ")"
         Return lv.Items(sKey).SubItems(nSpalte).Text
     End Function
 
     'Schließen wie der Benutzer: FormClosing trennt die Verbindung
-    Private Shared Sub Schliessen(ByVal f As frmMain)
+    Friend Shared Sub Schliessen(ByVal f As frmMain)
         f.Close()
         f.Dispose()
     End Sub
@@ -91,11 +92,13 @@ Public Class ConnectionTests
         End Using
     End Sub
 
+    'Server und Rückruf unter dem Namen localhost, der Rückruf-Listener auf der IP 127.0.0.1
     Public Sub TestListsFollowServerNotifications()
         Using srv = StandInServer.Start()
-            Dim f As frmMain = Verbinden(srv.Port)
+            Dim f As frmMain = Verbinden(srv.Port, "localhost")
             Try
                 Check.IsTrue(Warten(Function() f.lvDevices.Items.Count = 3 And f.lvSysVar.Items.Count = 4), "Listen nicht geladen")
+                Check.IsTrue(Warten(Function() f.TSLabelHomegearIP.Text = "verbunden mit localhost:" & srv.Port), "Statusleiste: " & f.TSLabelHomegearIP.Text)
                 Aufruf(srv.Port, "setSystemVariable", "<string>Begruessung</string>", "<string>Gute Nacht</string>")
                 Aufruf(srv.Port, "setSystemVariable", "<string>Zaehler</string>", "<i4>7</i4>")
                 Check.IsTrue(Warten(Function() Zelle(f.lvSysVar, "itmBegruessung", 2) = "Gute Nacht" And Zelle(f.lvSysVar, "itmZaehler", 2) = "7"),
