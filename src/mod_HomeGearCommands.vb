@@ -43,8 +43,10 @@ Module mod_HomeGearCommands
         Dim sNewName As String = InputBox("Neuer Name für " & dev.SerialNumber & ":", "Gerät umbenennen", dev.Name).Trim
         If sNewName = "" Or sNewName = dev.Name Then Exit Sub
 
+        'Danach alles neu laden, damit die Geräteliste den neuen Namen zeigt
         Try
             dev.Name = sNewName
+            HG.Reload()
         Catch ex As Exception
             ShowError("Umbenennen des Gerätes", ex)
         End Try
@@ -61,7 +63,10 @@ Module mod_HomeGearCommands
         Try
             'Nur bei OK mit gewählter, geänderter Schnittstelle übertragen
             If f.ShowDialog(owner) = DialogResult.OK AndAlso Not f.combNewInterface.SelectedItem Is Nothing Then
-                If f.SelectedInterface <> sCurrentInterface Then dev.Interface = HG.Interfaces(f.SelectedInterface)
+                If f.SelectedInterface <> sCurrentInterface Then
+                    dev.Interface = HG.Interfaces(f.SelectedInterface)
+                    HG.Reload()
+                End If
             End If
         Catch ex As Exception
             ShowError("Ändern der Schnittstelle", ex)
@@ -89,6 +94,8 @@ Module mod_HomeGearCommands
         Try
             Dim varAES As Variable = dev.Channels(Channel).Config("AES_ACTIVE")
             varAES.BooleanValue = Not varAES.BooleanValue
+            'Die AES-Spalte der Geräteliste kommt aus den neu geladenen Geräten
+            HG.Reload()
         Catch ex As Exception
             ShowError("Umschalten von AES (Kanal " & Channel & ")", ex)
         End Try

@@ -112,40 +112,58 @@ End Module
 ''' <summary>Gerätebefehle aus mod_HomeGearCommands gegen den Stand-in-Server; Prüfung nach HG.Reload.</summary>
 Public Class DeviceCommandsTests
 
-    Public Sub TestRenameKeepsNameOnCancelAndEmpty()
-        Using v As New Verbindung
-            Using New Dialoge(Klick("Cancel"), Eingabe("  "), Eingabe("Licht Diele"))
-                mod_HomeGearCommands.DeviceRename(v.HG, 1)
-                mod_HomeGearCommands.DeviceRename(v.HG, 1)
-                v.HG.Reload()
-                Check.Equal("Licht Flur", v.HG.Devices(1).Name)
-                mod_HomeGearCommands.DeviceRename(v.HG, 1)
-            End Using
-            v.HG.Reload()
-            Check.Equal("Licht Diele", v.HG.Devices(1).Name)
+    'frmMain, verbunden mit einem eigenen Stand-in-Server, mit geladener Geräteliste (Hilfen in ConnectionTests.vb)
+    Private Shared Sub MitHauptfenster(ByVal test As Action(Of frmMain))
+        Using srv = StandInServer.Start()
+            Dim f As frmMain = ConnectionTests.Verbinden(srv.Port)
+            Try
+                Check.IsTrue(ConnectionTests.Warten(Function() f.lvDevices.Items.Count = 3), "Geräteliste nicht geladen")
+                test(f)
+            Finally
+                ConnectionTests.Schliessen(f)
+            End Try
         End Using
+    End Sub
+
+    'Wie der Benutzer: Gerät in der Liste anklicken, dann Doppelklick oder Rechtsklick (Kontextmenü) darauf
+    Private Shared Sub Klicken(ByVal f As frmMain, ByVal sKey As String, ByVal bRechts As Boolean)
+        Dim itm As ListViewItem = f.lvDevices.Items(sKey)
+        itm.Selected = True
+        Dim e As EventArgs = If(bRechts, New MouseEventArgs(MouseButtons.Right, 1, itm.Bounds.X + 2, itm.Bounds.Y + 2, 0), EventArgs.Empty)
+        GetType(Control).GetMethod(If(bRechts, "OnMouseDown", "OnDoubleClick"), Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.lvDevices, New Object() {e})
+    End Sub
+
+    Public Sub TestRenameKeepsNameOnCancelAndEmpty()
+        MitHauptfenster(Sub(f)
+                            Using New Dialoge(Klick("Cancel"), Eingabe("  "), Eingabe("Licht Diele"))
+                                Klicken(f, "itm1", False)
+                                Klicken(f, "itm1", False)
+                                Check.Equal("Licht Flur", ConnectionTests.Zelle(f.lvDevices, "itm1", 1))
+                                Klicken(f, "itm1", False)
+                            End Using
+                            Check.Equal("Licht Diele", ConnectionTests.Zelle(f.lvDevices, "itm1", 1), "Liste nach dem Umbenennen")
+                        End Sub)
     End Sub
 
     Public Sub TestSetInterface()
-        Using v As New Verbindung
-            Using New Dialoge(Ausfuellen(Of frm_DeviceChangeInterface)(Sub(d) d.combNewInterface.SelectedItem = "HM-MOD-RPI-PCB-1"))
-                mod_HomeGearCommands.DeviceSetInterface(Nothing, v.HG, 1)
-            End Using
-            v.HG.Reload()
-            Check.Equal("HM-MOD-RPI-PCB-1", v.HG.Devices(1).Interface.ID)
-        End Using
+        MitHauptfenster(Sub(f)
+                            Using New Dialoge(Ausfuellen(Of frm_DeviceChangeInterface)(Sub(d) d.combNewInterface.SelectedItem = "HM-MOD-RPI-PCB-1"))
+                                Klicken(f, "itm1", True)
+                                f.conMnuDeviceChangeInterface.PerformClick()
+                            End Using
+                            Check.Equal("HM-MOD-RPI-PCB-1", ConnectionTests.Zelle(f.lvDevices, "itm1", 4), "Liste nach dem Ändern")
+                        End Sub)
     End Sub
 
     Public Sub TestToggleRoamingAndAES()
-        Using v As New Verbindung
-            mod_HomeGearCommands.DevicesToggleRoaming(Nothing, v.HG, 3)
-            mod_HomeGearCommands.DeviceToggleAES(v.HG, 2, 2)
-            mod_HomeGearCommands.DeviceToggleAES(v.HG, 2, 4)
-            v.HG.Reload()
-            Check.Equal(False, v.HG.Devices(3).Channels(0).Config("ROAMING").BooleanValue, "Roaming")
-            Check.Equal(False, v.HG.Devices(2).Channels(2).Config("AES_ACTIVE").BooleanValue, "AES Kanal 2")
-            Check.Equal(True, v.HG.Devices(2).Channels(4).Config("AES_ACTIVE").BooleanValue, "AES Kanal 4")
-        End Using
+        MitHauptfenster(Sub(f)
+                            Klicken(f, "itm3", True)
+                            f.conMnuDeviceRoaming.PerformClick()
+                            Check.Equal("", ConnectionTests.Zelle(f.lvDevices, "itm3", 6), "Roaming Haustür")
+                            Klicken(f, "itm1", True)
+                            f.conMnuDeviceToggleAESChannel1.PerformClick()
+                            Check.Equal("x", ConnectionTests.Zelle(f.lvDevices, "itm1", 7), "AES Licht Flur (Kanal 1)")
+                        End Sub)
     End Sub
 
     Public Sub TestFactoryResetAndUnpairAfterConfirmation()
