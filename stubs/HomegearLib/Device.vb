@@ -22,7 +22,7 @@ Public Class Device
         Firmware = CStr(Homegear.Member(s, "FIRMWARE"))
         AvailableFirmware = CStr(Homegear.Member(s, "AVAILABLE_FIRMWARE"))
         Dim interfaceId As String = CStr(Homegear.Member(s, "INTERFACE"))
-        If Not interfaces.TryGetValue(If(interfaceId, ""), mInterface) Then mInterface = New [Interface](interfaceId, "")
+        If Not interfaces.TryGetValue(If(interfaceId, ""), mInterface) Then mInterface = New [Interface](interfaceId)
     End Sub
 
     Public ReadOnly Property ID As Integer
@@ -74,14 +74,12 @@ Public Class Channels
 End Class
 
 Public Class Channel
-    Friend Sub New(ByVal index As Integer, ByVal typeString As String, ByVal direction As ChannelDirection, ByVal config As Variables, ByVal variables As Variables)
-        Me.Index = index
+    Friend Sub New(ByVal typeString As String, ByVal direction As ChannelDirection, ByVal config As Variables, ByVal variables As Variables)
         Me.TypeString = typeString
         Me.Direction = direction
         Me.Config = config
         Me.Variables = variables
     End Sub
-    Public ReadOnly Property Index As Integer
     Public ReadOnly Property TypeString As String
     Public ReadOnly Property Direction As ChannelDirection
     Public ReadOnly Property Config As Variables

@@ -111,7 +111,7 @@ Public Class Homegear
     Private Sub Load()
         Dim interfaces As New Interfaces
         For Each s As Dictionary(Of String, Object) In CType(Rpc.Invoke("listInterfaces"), Object())
-            interfaces.Add(CStr(s("ID")), New [Interface](CStr(s("ID")), CStr(Member(s, "TYPE"))))
+            interfaces.Add(CStr(s("ID")), New [Interface](CStr(s("ID"))))
         Next
         Dim devices As New Devices
         Dim list As Object() = CType(Rpc.Invoke("listDevices", True), Object())
@@ -121,7 +121,7 @@ Public Class Homegear
         For Each s As Dictionary(Of String, Object) In list
             If s.ContainsKey("CHANNEL") AndAlso devices.ContainsKey(CInt(s("ID"))) Then
                 Dim id As Integer = CInt(s("ID")), index As Integer = CInt(s("CHANNEL"))
-                devices(id).Channels.Add(index, New Channel(index, CStr(Member(s, "TYPE")), CType(CInt(Member(s, "DIRECTION")), ChannelDirection),
+                devices(id).Channels.Add(index, New Channel(CStr(Member(s, "TYPE")), CType(CInt(Member(s, "DIRECTION")), ChannelDirection),
                                                             LoadParamset(id, index, "MASTER"), LoadParamset(id, index, "VALUES")))
             End If
         Next
@@ -219,12 +219,10 @@ Public Class Interfaces
 End Class
 
 Public Class [Interface]
-    Friend Sub New(ByVal id As String, ByVal type As String)
+    Friend Sub New(ByVal id As String)
         Me.ID = id
-        Me.Type = type
     End Sub
     Public ReadOnly Property ID As String
-    Public ReadOnly Property Type As String
 End Class
 
 ''' <summary>The stand-in server keeps no timed events, so there is nothing to hold or to reload.</summary>

@@ -7,9 +7,6 @@ Namespace RPC
         rpcBoolean = 2
         rpcString = 3
         rpcFloat = 4
-        rpcArray = 5
-        rpcStruct = 6
-        rpcBase64 = 7
     End Enum
 
     Public Class RPCController
@@ -60,18 +57,15 @@ Namespace RPC
         End Function
 
         Public Sub Dispose() Implements IDisposable.Dispose
-            Try
-                If mListener IsNot Nothing Then
-                    Try
-                        Invoke("init", CallbackUrl, "")
-                    Catch ex As Exception
-                    End Try
-                    mListener.Stop()
-                    mListener = Nothing
-                End If
-                RaiseEvent ClientDisconnected(Me)
-            Catch ex As Exception
-            End Try
+            If mListener IsNot Nothing Then
+                Try
+                    Invoke("init", CallbackUrl, "")
+                Catch ex As Exception
+                End Try
+                mListener.Stop()
+                mListener = Nothing
+            End If
+            RaiseEvent ClientDisconnected(Me)
         End Sub
     End Class
 End Namespace

@@ -56,7 +56,7 @@ Public Class Variable
         Writeable = (CInt(Homegear.Member(description, "OPERATIONS")) And 2) = 2
         Dim min As Object = Homegear.Member(description, "MIN"), max As Object = Homegear.Member(description, "MAX"), def As Object = Homegear.Member(description, "DEFAULT")
         MinDouble = Number(min) : MaxDouble = Number(max) : DefaultDouble = Number(def)
-        MinInteger = CInt(MinDouble) : MaxInteger = CInt(MaxDouble) : DefaultInteger = CInt(DefaultDouble)
+        MinInteger = CInt(MinDouble) : MaxInteger = CInt(MaxDouble)
         Dim list = TryCast(Homegear.Member(description, "VALUE_LIST"), Object())
         ValueList = If(list Is Nothing, New String() {}, list.Select(Function(o) CStr(o)).ToArray())
     End Sub
@@ -121,7 +121,6 @@ Public Class Variable
 
     Public ReadOnly Property MinInteger As Integer
     Public ReadOnly Property MaxInteger As Integer
-    Public ReadOnly Property DefaultInteger As Integer
     Public ReadOnly Property MinDouble As Double
     Public ReadOnly Property MaxDouble As Double
     Public ReadOnly Property DefaultDouble As Double

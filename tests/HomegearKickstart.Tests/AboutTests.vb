@@ -13,8 +13,9 @@ Public Class AboutTests
             f.TSBtnAbout.PerformClick()
         End Using
         f.Dispose()
-        Check.Equal(sProdukt & "|Version " & mod_HGKickstartVersion.GetKickstartVersionID() & " QAD (Quick and Dirty)-Edition", sGesehen)
-        Check.Equal(sProdukt & " " & mod_HGKickstartVersion.GetKickstartVersionID(), f.Text, "Titelleiste")
+        'Die Version des Projekts (<Version> in HomegearKickstart.vbproj)
+        Check.Equal(sProdukt & "|Version 1.0.0 QAD (Quick and Dirty)-Edition", sGesehen)
+        Check.Equal(sProdukt & " 1.0.0", f.Text, "Titelleiste")
     End Sub
 
 End Class

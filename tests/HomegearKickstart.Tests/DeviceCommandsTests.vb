@@ -251,7 +251,8 @@ Public Class DeviceCommandsTests
             Using New Dialoge(antwort)
                 mod_HomeGearCommands.DevicesLearn(Nothing, v.HG)
             End Using
-            Check.IsTrue(sRest.EndsWith(" Sekunden"), "Restzeit: " & sRest)
+            'Der Designer zeigt "60 Sekunden"; weniger kann nur der Timer aus TimeLeftInPairingMode gesetzt haben
+            Check.IsTrue(sRest.EndsWith(" Sekunden") And Val(sRest) > 0 And Val(sRest) < 60, "Restzeit: " & sRest)
             Check.Equal(0, v.HG.TimeLeftInPairingMode(), "Anlernmodus angehalten")
             v.HG.Reload()
             Check.IsTrue(v.HG.Devices.Values.Any(Function(x) x.SerialNumber = "MEQ0123456"), "Gerät angelernt")

@@ -31,16 +31,19 @@ Public Class OpenHABTests
     End Function
 
     Public Sub TestTemplateFolderDialog()
-        ' Abbrechen lässt den alten Ordner stehen; OK übernimmt den Ordner, bei dem der Dialog beginnt (den gespeicherten)
+        ' Abbrechen lässt den alten Ordner stehen; OK übernimmt den im Dialog gewählten Ordner (Knoten "Personal", das Benutzerverzeichnis)
         Dim strOrdner As String = NeuerOrdner()
-        Using New Dialoge(Klick("Cancel"), Klick("OK"))
+        Dim waehlen = Sub(f As Form)
+                          Dim tv As TreeView = f.Controls.OfType(Of TreeView).First()
+                          tv.SelectedNode = tv.Nodes(0).Nodes(0)
+                          Klick("OK")(f)
+                      End Sub
+        Using New Dialoge(Klick("Cancel"), waehlen)
             mod_openHABTemplateFiles.SetopenHABTemplateFolder(Nothing)
             Check.Equal(strOrdner, Global.HomegearKickstart.My.Settings.openHABTemplateFolder, "nach Abbrechen")
-            Dim strNeu As String = NeuerOrdner()
             mod_openHABTemplateFiles.SetopenHABTemplateFolder(Nothing)
-            Check.Equal(strNeu, Global.HomegearKickstart.My.Settings.openHABTemplateFolder, "nach OK")
-            IO.Directory.Delete(strNeu)
         End Using
+        Check.Equal(Environment.GetFolderPath(Environment.SpecialFolder.Personal), Global.HomegearKickstart.My.Settings.openHABTemplateFolder, "nach OK")
         IO.Directory.Delete(strOrdner)
     End Sub
 
