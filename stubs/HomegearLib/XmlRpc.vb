@@ -192,8 +192,9 @@ Friend Class XmlRpcListener
         For Each line As String In head.ToString().Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
             Dim field As String() = line.Split(New Char() {":"c}, 2)
             If field.Length < 2 Then Continue For
-            If field(0).Trim().Equals("Content-Length", StringComparison.OrdinalIgnoreCase) Then length = Integer.Parse(field(1).Trim())
-            If field(0).Trim().Equals("Expect", StringComparison.OrdinalIgnoreCase) Then
+            Dim name As String = field(0).Trim()
+            If name.Equals("Content-Length", StringComparison.OrdinalIgnoreCase) Then length = Integer.Parse(field(1).Trim())
+            If name.Equals("Expect", StringComparison.OrdinalIgnoreCase) Then
                 Dim go As Byte() = Encoding.ASCII.GetBytes("HTTP/1.1 100 Continue" & vbCrLf & vbCrLf)
                 stream.Write(go, 0, go.Length)
             End If

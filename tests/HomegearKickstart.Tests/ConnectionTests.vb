@@ -11,13 +11,6 @@ Imports HomegearKickstart
 ''' </summary>
 Public Class ConnectionTests
 
-    Private Shared Function FreierPort() As Integer
-        Dim l As New TcpListener(IPAddress.Loopback, 0)
-        l.Start()
-        FreierPort = CType(l.LocalEndpoint, IPEndPoint).Port
-        l.Stop()
-    End Function
-
     'Wie Reconnect: die Werte stehen in My.Settings (nur im Speicher, nicht gespeichert) und Connect speichert nicht;
     'sName: wie Server und Rückruf angesprochen werden (Callback-IP bleibt 127.0.0.1)
     Friend Shared Function Verbinden(ByVal nPort As Integer, Optional ByVal sName As String = "127.0.0.1") As frmMain
@@ -29,7 +22,7 @@ Public Class ConnectionTests
             .HomgearPort = nPort
             .CallbackHostname = sName
             .CallbackIP = "127.0.0.1"
-            .CallbackPort = FreierPort()
+            .CallbackPort = StandInServer.FreierPort()
             GetType(frmMain).GetMethod("Connect", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {.HomegearIP, .HomgearPort, .CallbackHostname, .CallbackIP, .CallbackPort, False})
         End With
         Return f
@@ -119,7 +112,7 @@ Public Class ConnectionTests
         Using d
             Dim h As IntPtr = f.Handle
             'Auf diesem Port hört niemand
-            GetType(frmMain).GetMethod("Connect", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {"127.0.0.1", FreierPort(), "127.0.0.1", "127.0.0.1", FreierPort(), False})
+            GetType(frmMain).GetMethod("Connect", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {"127.0.0.1", StandInServer.FreierPort(), "127.0.0.1", "127.0.0.1", StandInServer.FreierPort(), False})
             Warten(Function() bGeschlossen Or d.Gesehen.Count >= 2 And Application.OpenForms.Count = 0)
         End Using
         Check.IsTrue(d.Gesehen.Count >= 2, "Dialoge: " & String.Join(" / ", d.Gesehen))

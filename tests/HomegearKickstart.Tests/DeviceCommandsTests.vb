@@ -1,5 +1,3 @@
-Imports System.Net
-Imports System.Net.Sockets
 Imports System.Threading
 Imports HomegearLib
 
@@ -12,12 +10,7 @@ Friend Class Verbindung
     Public ReadOnly HG As Homegear
 
     Public Sub New()
-        Dim l As New TcpListener(IPAddress.Loopback, 0)
-        l.Start()
-        Dim nCallbackPort As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
-        l.Stop()
-
-        Rpc = New RPC.RPCController("127.0.0.1", Server.Port, "127.0.0.1", "127.0.0.1", nCallbackPort, Nothing, Nothing)
+        Rpc = New RPC.RPCController("127.0.0.1", Server.Port, "127.0.0.1", "127.0.0.1", StandInServer.FreierPort(), Nothing, Nothing)
         HG = New Homegear(Rpc)
         Dim geladen As New ManualResetEvent(False)
         AddHandler HG.Reloaded, Sub(s) geladen.Set()
@@ -109,7 +102,7 @@ Friend Module Antworten
 
 End Module
 
-''' <summary>Gerätebefehle aus mod_HomeGearCommands gegen den Stand-in-Server; Prüfung nach HG.Reload.</summary>
+''' <summary>Gerätebefehle aus mod_HomeGearCommands gegen den Stand-in-Server; Prüfung in der Geräteliste von frmMain oder nach HG.Reload.</summary>
 Public Class DeviceCommandsTests
 
     'frmMain, verbunden mit einem eigenen Stand-in-Server, mit geladener Geräteliste (Hilfen in ConnectionTests.vb)

@@ -75,11 +75,16 @@ Public Class StandInServer
     End Sub
 
     ''' <summary>dataFile: andere Datendatei statt devices.xml neben der exe (optional).</summary>
-    Public Shared Function Start(Optional ByVal dataFile As String = Nothing) As StandInServer
+    ''' <summary>Ein Port von 127.0.0.1, der gerade frei ist.</summary>
+    Public Shared Function FreierPort() As Integer
         Dim l As New TcpListener(IPAddress.Loopback, 0)
         l.Start()
-        Dim nPort As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
+        FreierPort = CType(l.LocalEndpoint, IPEndPoint).Port
         l.Stop()
+    End Function
+
+    Public Shared Function Start(Optional ByVal dataFile As String = Nothing) As StandInServer
+        Dim nPort As Integer = FreierPort()
 
         Dim psi As New ProcessStartInfo("mono", """" & ServerExe() & """ " & nPort & If(dataFile Is Nothing, "", " """ & dataFile & """"))
         psi.UseShellExecute = False
