@@ -30,6 +30,8 @@ Public NotInheritable Class frm_About
         ' Shell execution lets Windows open the URL in the default browser instead of starting it
         ' as a program.
         myPi.UseShellExecute = True
+        ' Mono on Linux no longer hands a URL to the desktop by shell execution; xdg-open opens it there.
+        If Environment.OSVersion.Platform = PlatformID.Unix Then myPi = New ProcessStartInfo("xdg-open", target) With {.UseShellExecute = False}
         Process.Start(myPi)
     End Sub
 

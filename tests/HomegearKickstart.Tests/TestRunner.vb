@@ -74,7 +74,6 @@ Public Class StandInServer
         mProcess = p
     End Sub
 
-    ''' <summary>dataFile: andere Datendatei statt devices.xml neben der exe (optional).</summary>
     ''' <summary>Ein Port von 127.0.0.1, der gerade frei ist.</summary>
     Public Shared Function FreierPort() As Integer
         Dim l As New TcpListener(IPAddress.Loopback, 0)
@@ -83,6 +82,7 @@ Public Class StandInServer
         l.Stop()
     End Function
 
+    ''' <summary>dataFile: andere Datendatei statt devices.xml neben der exe (optional).</summary>
     Public Shared Function Start(Optional ByVal dataFile As String = Nothing) As StandInServer
         Dim nPort As Integer = FreierPort()
 
