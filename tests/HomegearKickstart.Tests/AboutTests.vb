@@ -34,10 +34,7 @@ Public Class AboutTests
                               End Sub)
                 f.TSBtnAbout.PerformClick()
             End Using
-            Dim sw As Stopwatch = Stopwatch.StartNew()
-            Do Until IO.File.Exists(strBasis & ".txt") Or sw.ElapsedMilliseconds > 10000
-                Threading.Thread.Sleep(100)
-            Loop
+            ConnectionTests.Warten(Function() IO.File.Exists(strBasis & ".txt"))
             Threading.Thread.Sleep(500)
             Check.Equal("http://homegear.eu" & vbLf, If(IO.File.Exists(strBasis & ".txt"), IO.File.ReadAllText(strBasis & ".txt"), ""), "an BROWSER übergeben")
         Finally
