@@ -57,6 +57,7 @@ Partial Class frm_CreateOpenHABBinding
         'cmdCopyToClipboard
         '
         Me.cmdCopyToClipboard.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdCopyToClipboard.Enabled = False
         Me.cmdCopyToClipboard.ImeMode = System.Windows.Forms.ImeMode.NoControl
         Me.cmdCopyToClipboard.Location = New System.Drawing.Point(457, 248)
         Me.cmdCopyToClipboard.Name = "cmdCopyToClipboard"

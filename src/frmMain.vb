@@ -540,6 +540,8 @@ Public Class frmMain
         If Not IsNothing(mHG) Then
             mHG.Dispose()
             mHG = Nothing
+        End If
+        If Not IsNothing(mHGServer) Then
             mHGServer.Dispose()
             mHGServer = Nothing
         End If

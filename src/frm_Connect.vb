@@ -89,7 +89,7 @@ Public Class frm_Connect
         If Not IsNumeric(CType(sender, TextBox).Text) Then
             errProvider.SetError(CType(sender, Control), "Bitte geben Sie eine Portnummer ein")
         Else
-            Dim nPort As Integer = CInt(CType(sender, TextBox).Text)
+            Dim nPort As Double = CDbl(CType(sender, TextBox).Text)
             If (nPort <= 0) Or (nPort > 65535) Then
                 errProvider.SetError(CType(sender, Control), "Bitte geben Sie eine Portnummer zwischen 1 und 65535 ein")
             Else

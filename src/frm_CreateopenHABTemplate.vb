@@ -39,6 +39,7 @@ Public Class frm_CreateopenHABTemplate
         Dim templOH2x As String = ""
 
         For Each DeviceID As Integer In mDeviceID
+            templOH2x = ""
             Try
                 templOH2x = GetopenHABItemTemplatetext(mHGServer, DeviceID)
                 Dim deviceSerial As String = mHGServer.Devices.Item(DeviceID).SerialNumber.ToString
@@ -78,6 +79,8 @@ Public Class frm_CreateopenHABTemplate
         ' Moves the caret to the start so the first definition is visible after appending.
         tbTemplateText.Select(0, 0)
         tbTemplateText.ScrollToCaret()
+        ' Copying is only possible when there is text.
+        cmdCopyToClipboard.Enabled = Not (tbTemplateText.Text = "")
 
         If unknownTemplates.Count > 0 Then
             ' When every device lacks a template there is nothing to copy, so the dialog closes;
@@ -145,6 +148,7 @@ Public Class frm_CreateopenHABTemplate
 
         If tbGroup.Text.Length = 0 Then
             MsgBox("Bitte geben Sie einen gültigen Gruppennamen an.", vbOKOnly + vbCritical, "Fehler")
+            Exit Sub
         End If
 
         ' The trimmed group name is saved so the next dialog starts with it (see InitForm).

@@ -180,7 +180,7 @@ Public Class frm_DeviceEditChannels
                 ' The unit is appended even when Wert is empty, as it is for Action.
                 If Unit <> "" Then Wert = Wert & " " & Unit
 
-                AddItem(ChannelID, ConfigParameterID, GroupID, GroupName, ValueReadOnly, ValueWriteable, ValueName, WertTyp, Wert, ValueMin, ValueMax)
+                AddItem(ChannelID, ConfigParameterID, GroupID, GroupName, True, ValueWriteable, ValueName, WertTyp, Wert, ValueMin, ValueMax)
 
             Next
         Next

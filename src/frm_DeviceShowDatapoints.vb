@@ -204,7 +204,7 @@ Public Class frm_DeviceShowDatapoints
                     ' of an Action.
                     If ChanUnit <> "" Then ValWert = ValWert & " " & ChanUnit
 
-                    AddItem(ChanI, ChanK, ChanKey, ChanInfo, ChanIsReadonly, KeyIsWriteable, ValName, ValTyp, ValWert, ChanMinValue, ChanMaxValue)
+                    AddItem(ChanI, ChanK, ChanKey, ChanInfo, True, KeyIsWriteable, ValName, ValTyp, ValWert, ChanMinValue, ChanMaxValue)
 
                 Next
             Next

@@ -40,6 +40,7 @@ Public Class frm_Learn
     mHG.EnablePairingMode(True, 60)
     bPairingActive = True
     cmdOK.Text = "Anhalten"
+    lblLearnStatus.Text = "Anlernmodus, verbleibende Zeit:"
 
   End Sub
 
@@ -81,6 +82,11 @@ Public Class frm_Learn
 
     End If
 
+  End Sub
+
+  Private Sub frm_Learn_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    ' Closing the dialog ends a running pairing mode on the server.
+    If bPairingActive Then LearningStop(False)
   End Sub
 
 #End Region

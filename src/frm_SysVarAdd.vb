@@ -86,12 +86,13 @@ Public Class frm_SysVarAdd
             mSysVarInitVal = combBoolean.SelectedIndex = 0
             e.Cancel = False
         ElseIf RadioSysVarInteger.Checked Then
-            If Not IsNumeric(tbValInteger.Text) Then
+            Dim nValue As Integer
+            If Not Integer.TryParse(tbValInteger.Text, nValue) Then
                 MsgBox("Ungültige Ganzzahl / Invalid Integer Value", MsgBoxStyle.Critical, "Fehler / Error")
                 Return
             End If
             mSysVarType = RPCVariableType.rpcInteger
-            mSysVarInitVal = CInt(tbValInteger.Text)
+            mSysVarInitVal = nValue
             e.Cancel = False
         ElseIf RadioSysVarFloat.Checked Then
             If Not IsNumeric(tbValFloat.Text) Then

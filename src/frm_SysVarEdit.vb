@@ -98,12 +98,12 @@ Public Class frm_SysVarEdit
         e.Cancel = False
 
       Case RPC.RPCVariableType.rpcInteger
-        If IsNumeric(tbNewValue.Text) = False Then
+        Dim nValue As Integer
+        If Integer.TryParse(tbNewValue.Text, nValue) = False Then
           MsgBox("Ungültige Ganzzahl / Invalid Integer Value", MsgBoxStyle.Critical, "Fehler / Error")
           Exit Sub
         End If
-        ' CInt rounds a decimal entry to the nearest even number, so 2.5 becomes 2.
-        mNewValue = CInt(tbNewValue.Text)
+        mNewValue = nValue
         e.Cancel = False
 
       Case RPC.RPCVariableType.rpcFloat

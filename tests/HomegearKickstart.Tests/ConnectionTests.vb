@@ -108,16 +108,22 @@ Public Class ConnectionTests
         Dim bGeschlossen As Boolean = False
         Dim f As New frmMain()
         AddHandler f.FormClosed, Sub(s, e) bGeschlossen = True
-        Dim d As New Dialoge(Klick("OK"), Klick("Abbrechen"))
+        'Im erneut gezeigten Dialog zuerst einen Port außerhalb des Bereichs bestätigen (Fehlermeldung), dann abbrechen
+        Dim portZuGross = Ausfuellen(Of frm_Connect)(Sub(c)
+                                                         c.tbHomgearIP.Text = "127.0.0.1"
+                                                         c.tbHomgearPort.Text = "1e10"
+                                                     End Sub)
+        Dim d As New Dialoge(Klick("OK"), portZuGross, Klick("OK"), Klick("Abbrechen"))
         Using d
             Dim h As IntPtr = f.Handle
             'Auf diesem Port hört niemand
             GetType(frmMain).GetMethod("Connect", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {"127.0.0.1", StandInServer.FreierPort(), "127.0.0.1", "127.0.0.1", StandInServer.FreierPort(), False})
-            Warten(Function() bGeschlossen Or d.Gesehen.Count >= 2 And Application.OpenForms.Count = 0)
+            Warten(Function() bGeschlossen Or d.Gesehen.Count >= 4 And Application.OpenForms.Count = 0)
         End Using
-        Check.IsTrue(d.Gesehen.Count >= 2, "Dialoge: " & String.Join(" / ", d.Gesehen))
+        Check.IsTrue(d.Gesehen.Count >= 4, "Dialoge: " & String.Join(" / ", d.Gesehen))
         Check.IsTrue(d.Gesehen(0).StartsWith("Fehler: Fehler beim Verbinden mit Homegear:"), d.Gesehen(0))
         Check.IsTrue(d.Gesehen(1).StartsWith("Homegear Verbindung:"), "Verbindungsdialog: " & d.Gesehen(1))
+        Check.Equal("Eingabefehler: Bitte geben Sie eine Portnummer zwischen 1 und 65535 ein", d.Gesehen(2))
         Check.IsTrue(bGeschlossen Or f.IsDisposed, "Abbrechen schließt das Hauptfenster")
     End Sub
 

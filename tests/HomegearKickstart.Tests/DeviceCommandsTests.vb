@@ -196,8 +196,8 @@ Public Class DeviceCommandsTests
                 mod_HomeGearCommands.ShowDeviceDatapoints(Nothing, v.HG, 2)
             End Using
         End Using
-        Check.IsTrue(sKanaele.Contains("TEMPERATURE_OFFSET") And sKanaele.Contains("BOOST_TIME_PERIOD"), sKanaele)
-        For Each sText In {"SET_TEMPERATURE", " °C", (30.5).ToString(), "0: AUTO-MODE, 1: MANU-MODE"}
+        Check.IsTrue(sKanaele.Contains("TEMPERATURE_OFFSET") And sKanaele.Contains("BOOST_TIME_PERIOD|5 min|Ganzzahl|r/w|"), sKanaele)
+        For Each sText In {"SET_TEMPERATURE", " °C", (30.5).ToString(), "0: AUTO-MODE, 1: MANU-MODE", "CONTROL_MODE|0: AUTO-MODE|Liste|r/w|"}
             Check.IsTrue(sDatenpunkte.Contains(sText), sText & " fehlt in " & sDatenpunkte)
         Next
     End Sub

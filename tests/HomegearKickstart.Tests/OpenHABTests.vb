@@ -59,6 +59,8 @@ Public Class OpenHABTests
             IO.File.WriteAllText(IO.Path.Combine(strOrdner, "HomeMaticBidCoS_HM-CC-RT-DN.txt"), cVorlage.Replace("Switch", "Number"))
             Dim strZeile2 As String = "Number itmHeizung_Wohnzimmer ""Heizung Wohnzimmer"" (gFlur) {homematic=""address=MEQ0814402""}"
             Check.Equal(strZeile1 & vbNewLine & strZeile2, ItemDefinition(v, 1, 2), "zwei Geräte")
+            ' Gerät 99 gibt es (nicht mehr) auf dem Server: es fehlt, ohne dass Gerät 1 doppelt erscheint
+            Check.Equal(strZeile1, ItemDefinition(v, 1, 99), "Gerät fehlt")
         End Using
         IO.Directory.Delete(strOrdner, True)
     End Sub
@@ -70,6 +72,15 @@ Public Class OpenHABTests
             mod_openHABTemplateFiles.ShowopenHABItemDefinition(Nothing, v.HG, 3)
             d.Dispose()
             Check.IsTrue(d.Gesehen.Contains("Gerätevorlage nicht gefunden: Eine Vorlage konnte nicht gefunden werden."), String.Join(" | ", d.Gesehen))
+            ' Ein Gerät, das es nicht mehr gibt, ergibt keinen Text: nichts zu kopieren
+            Dim bKopierbar As Boolean = True
+            Using New Dialoge(Sub(f)
+                                  bKopierbar = CType(f, frm_CreateopenHABTemplate).cmdCopyToClipboard.Enabled
+                                  f.Close()
+                              End Sub)
+                mod_openHABTemplateFiles.ShowopenHABItemDefinition(Nothing, v.HG, 99)
+            End Using
+            Check.IsTrue(Not bKopierbar, "Kopieren ohne Text möglich")
         End Using
         IO.Directory.Delete(strOrdner)
     End Sub
@@ -77,6 +88,10 @@ Public Class OpenHABTests
     Public Sub TestBindingForTwoDatapoints()
         Dim lstTexte As New List(Of String)
         Using v As New Verbindung
+            Using fLeer As New frm_CreateOpenHABBinding(v.HG)
+                fLeer.Show()
+                Check.IsTrue(Not fLeer.cmdCopyToClipboard.Enabled, "Kopieren ohne Text möglich")
+            End Using
             Using New Dialoge(Sub(f)
                                   ' Datenpunkte von Gerät 1: STATE (schreibbar) und WORKING (nur lesbar) auswählen
                                   Dim fDP As frm_DeviceShowDatapoints = CType(f, frm_DeviceShowDatapoints)

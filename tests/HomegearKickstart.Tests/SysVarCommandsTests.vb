@@ -26,7 +26,7 @@ Public Class SysVarCommandsTests
     Public Sub TestAddEachTypeAndRefuseWrongInteger()
         Using v As New Verbindung
             Dim d As New Dialoge(Neu("s1", "String", "Hallo"), Neu("b1", "Boolean", "false"),
-                                 Neu("i1", "Integer", "zwölf"), Klick("OK"), Neu("i1", "Integer", "12"),
+                                 Neu("i1", "Integer", "zwölf"), Klick("OK"), Neu("i1", "Integer", "3000000000"), Klick("OK"), Neu("i1", "Integer", "12"),
                                  Neu("f1", "Float", (2.5).ToString()))
             Using d
                 For i As Integer = 1 To 4
@@ -34,6 +34,7 @@ Public Class SysVarCommandsTests
                 Next
             End Using
             Check.IsTrue(d.Gesehen(3).Contains("Ungültige Ganzzahl"), d.Gesehen(3))
+            Check.IsTrue(d.Gesehen(5).Contains("Ungültige Ganzzahl"), "zu groß: " & d.Gesehen(5))
             v.HG.SystemVariables.Reload()
             Dim s As String = Werte(v.HG)
             For Each erwartet In {"s1=rpcString:Hallo", "b1=rpcBoolean:False", "i1=rpcInteger:12", "f1=rpcFloat:" & (2.5).ToString()}
@@ -42,16 +43,22 @@ Public Class SysVarCommandsTests
         End Using
     End Sub
 
-    Public Sub TestEditBooleanAndFloat()
+    Public Sub TestEditValuesAndRefuseWrongInteger()
         Using v As New Verbindung
-            Using New Dialoge(Ausfuellen(Of frm_SysVarEdit)(Sub(d) d.combBoolean.SelectedIndex = 0),
-                              Ausfuellen(Of frm_SysVarEdit)(Sub(d) d.tbNewValue.Text = (19.25).ToString()))
+            Dim d As New Dialoge(Ausfuellen(Of frm_SysVarEdit)(Sub(x) x.combBoolean.SelectedIndex = 0),
+                                 Ausfuellen(Of frm_SysVarEdit)(Sub(x) x.tbNewValue.Text = (19.25).ToString()),
+                                 Ausfuellen(Of frm_SysVarEdit)(Sub(x) x.tbNewValue.Text = "3000000000"), Klick("OK"),
+                                 Ausfuellen(Of frm_SysVarEdit)(Sub(x) x.tbNewValue.Text = "8"))
+            Using d
                 mod_HomeGearCommands.SysVarEdit(Nothing, v.HG, "Urlaubsmodus")
                 mod_HomeGearCommands.SysVarEdit(Nothing, v.HG, "Nachtabsenkung")
+                mod_HomeGearCommands.SysVarEdit(Nothing, v.HG, "Anzahl_Personen")
             End Using
+            Check.IsTrue(d.Gesehen(3).Contains("Ungültige Ganzzahl"), "zu groß: " & d.Gesehen(3))
             v.HG.SystemVariables.Reload()
             Check.Equal(True, v.HG.SystemVariables("Urlaubsmodus").BooleanValue)
             Check.Equal(19.25, v.HG.SystemVariables("Nachtabsenkung").FloatValue)
+            Check.Equal(8, v.HG.SystemVariables("Anzahl_Personen").IntegerValue)
         End Using
     End Sub
 
