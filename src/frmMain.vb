@@ -72,7 +72,7 @@ Public Class frmMain
             mHG = New HomegearLib.Homegear(mHGServer)
         Catch ex As Exception
             ' The wait panel must be hidden before the connect dialog opens. While it is visible,
-            ' Form1_FormClosing cancels every close, so cancelling the dialog would not end the
+            ' frmMain_FormClosing cancels every close, so cancelling the dialog would not end the
             ' program.
             PanelWaitHide()
 
@@ -501,7 +501,7 @@ Public Class frmMain
         mod_HomeGearCommands.SysVarDelete(mHG, mSelectedSysVarID)
     End Sub
 
-    Private Sub conMnuValueEdit_Click(sender As System.Object, e As System.EventArgs) Handles conMnuSysVarValueEdit.Click
+    Private Sub conMnuSysVarValueEdit_Click(sender As System.Object, e As System.EventArgs) Handles conMnuSysVarValueEdit.Click
         mod_HomeGearCommands.SysVarEdit(Me, mHG, mSelectedSysVarID)
     End Sub
 
@@ -557,7 +557,7 @@ Public Class frmMain
     ''' While the wait panel is up, closing is refused. A close started from the connect dialog
     ''' therefore only works after PanelWaitHide.
     ''' </summary>
-    Private Sub Form1_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmMain_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         'Formular-Schliessen abbrechen, falls noch Wait-Panel angezeigt wird (um diesen Text anzuzeigen)
         If PanelWait.Visible Then
             e.Cancel = True
@@ -725,34 +725,34 @@ Public Class frmMain
             Dim d As New ShowDlgConnectCallback(AddressOf ShowDlgConnect)
             Me.Invoke(d, New Object() {})
         Else
-            Dim i As New frm_Connect()
+            Dim f As New frm_Connect()
 
             'Dialog anzeigen
-            i.ShowDialog(Me)
+            f.ShowDialog(Me)
             ' Anything other than OK ends the program.
-            If Not i.DialogResult = DialogResult.OK Then
-                i.Dispose()
+            If Not f.DialogResult = DialogResult.OK Then
+                f.Dispose()
                 Me.Close()
                 Exit Sub
             End If
 
             'Eingaben sichern
-            Dim tbHomgearPort As Integer
+            Dim HomegearPort As Integer
             Dim CallbackPort As Integer
             Dim sHomegearIP As String
             Dim strCallbackHostname, strCallbackIP As String
 
-            sHomegearIP = i.tbHomgearIP.Text
+            sHomegearIP = f.tbHomgearIP.Text
             ' The text is converted to Integer implicitly, so the dialog must deliver numeric port
             ' text.
-            tbHomgearPort = i.tbHomgearPort.Text
-            strCallbackHostname = i.tbCallbackHostname.Text
-            strCallbackIP = i.tbCallbackIP.Text
-            CallbackPort = i.tbCallbackPort.Text
+            HomegearPort = f.tbHomgearPort.Text
+            strCallbackHostname = f.tbCallbackHostname.Text
+            strCallbackIP = f.tbCallbackIP.Text
+            CallbackPort = f.tbCallbackPort.Text
             ' All values are copied out before the dialog is disposed.
-            i.Dispose()
+            f.Dispose()
 
-            Connect(sHomegearIP, tbHomgearPort, strCallbackHostname, strCallbackIP, CallbackPort, True)
+            Connect(sHomegearIP, HomegearPort, strCallbackHostname, strCallbackIP, CallbackPort, True)
         End If
     End Sub
 
@@ -802,7 +802,7 @@ Public Class frmMain
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub lvFilterliste_ColumnClick(sender As Object, e As ColumnClickEventArgs) Handles lvDevices.ColumnClick
+    Private Sub lvDevices_ColumnClick(sender As Object, e As ColumnClickEventArgs) Handles lvDevices.ColumnClick
         'Spaltenkopf anzeigen
         If e.Column = clvColumnSorter.SortColumn Then
             'Spaltenkopf toggeln

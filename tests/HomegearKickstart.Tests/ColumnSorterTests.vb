@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports HomegearKickstart
 
 ''' <summary>
-''' Sortierung der Geräteliste in frmMain per Klick auf den Spaltenkopf (lvFilterliste_ColumnClick).
+''' Sortierung der Geräteliste in frmMain per Klick auf den Spaltenkopf (lvDevices_ColumnClick).
 ''' </summary>
 Public Class ColumnSorterTests
 
@@ -19,7 +19,7 @@ Public Class ColumnSorterTests
     End Function
 
     Private Shared Sub ClickColumn(ByVal f As frmMain, ByVal column As Integer)
-        GetType(frmMain).GetMethod("lvFilterliste_ColumnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {f.lvDevices, New ColumnClickEventArgs(column)})
+        GetType(frmMain).GetMethod("lvDevices_ColumnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {f.lvDevices, New ColumnClickEventArgs(column)})
     End Sub
 
     Private Shared Function Column(ByVal f As frmMain, ByVal col As Integer) As String
