@@ -17,7 +17,7 @@ Public Class frm_CreateOpenHABBinding
 
         ' Fügen Sie Initialisierungen nach dem InitializeComponent()-Aufruf hinzu.
         mDevices = Devices
-        mHgServer = HGServer
+        mHGServer = HGServer
     End Sub
 
     Public Sub New(ByRef HGServer As Homegear)
@@ -26,7 +26,7 @@ Public Class frm_CreateOpenHABBinding
 
         ' Fügen Sie Initialisierungen nach dem InitializeComponent()-Aufruf hinzu.
         mDevices = New List(Of typeDeviceInfo)
-        mHgServer = HGServer
+        mHGServer = HGServer
     End Sub
 
 	''' <summary>
@@ -89,7 +89,7 @@ Public Class frm_CreateOpenHABBinding
 				DeviceName = mHGServer.Devices(Device.DeviceID).Name
 
 				' CRLF goes only between lines, so the text has no trailing line break.
-				If mBindingText <> "" Then mBindingText = mBindingText & Chr(13) & Chr(10)
+				If mBindingText <> "" Then mBindingText = mBindingText & vbCrLf
 
 				If chkCompleteDefinition.Checked Then
 
@@ -129,14 +129,14 @@ Public Class frm_CreateOpenHABBinding
 			Case VariableType.tDouble
 				' Result looks like: Number<TAB>itmName "Name [%.1f]"<TAB>, with the binding
 				' appended after it.
-				mBindingText = mBindingText & "Number" & Chr(9) & "itm" & ItemName & " """ & ItemName & " [%." & Decimals & "f]""" & Chr(9)
+				mBindingText = mBindingText & "Number" & vbTab & "itm" & ItemName & " """ & ItemName & " [%." & Decimals & "f]""" & vbTab
 			Case VariableType.tInteger
-				mBindingText = mBindingText & "Number" & Chr(9) & "itm" & ItemName & " """ & ItemName & " [%d]""" & Chr(9)
+				mBindingText = mBindingText & "Number" & vbTab & "itm" & ItemName & " """ & ItemName & " [%d]""" & vbTab
 			Case VariableType.tBoolean
 				If isReadOnly Then
-					mBindingText = mBindingText & "Contact" & Chr(9) & "itm" & ItemName & " """ & ItemName & " [MAP(replaceme.map):%s]""" & Chr(9) & "<contact>" & Chr(9)
+					mBindingText = mBindingText & "Contact" & vbTab & "itm" & ItemName & " """ & ItemName & " [MAP(replaceme.map):%s]""" & vbTab & "<contact>" & vbTab
 				Else
-					mBindingText = mBindingText & "Switch" & Chr(9) & "itm" & ItemName & " """ & ItemName & " [MAP(replaceme.map):%s]""" & Chr(9) & "<switch>" & Chr(9)
+					mBindingText = mBindingText & "Switch" & vbTab & "itm" & ItemName & " """ & ItemName & " [MAP(replaceme.map):%s]""" & vbTab & "<switch>" & vbTab
 				End If
 			' String and other types get no item prefix, only the binding.
 			Case VariableType.tString

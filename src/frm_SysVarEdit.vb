@@ -3,7 +3,7 @@ Imports HomegearLib
 Public Class frm_SysVarEdit
 
   Private mName As String
-  Private mSysVarType As RPC.RPCVariableType = 0
+  Private mSysVarType As RPC.RPCVariableType = RPC.RPCVariableType.rpcVoid
   Private mCurrentValue As Object = Nothing
   Private mNewValue As Object = Nothing
 
