@@ -76,7 +76,7 @@ Public Class frmMain
             ' program.
             PanelWaitHide()
 
-            MsgBox("Fehler beim Verbindungsaufbau: " & ex.Message.ToString, MsgBoxStyle.Critical, "Verbindungsfehler")
+            MsgBox("Fehler beim Verbindungsaufbau: " & ex.Message, MsgBoxStyle.Critical, "Verbindungsfehler")
 
             ' The user is sent back to the dialog. A cancel there closes the form.
             ShowDlgConnect()
@@ -407,7 +407,6 @@ Public Class frmMain
             If mHG Is Nothing Then Exit Sub
 
 
-            Dim sName As String
             Dim sValue As String = ""
             Dim sTypeDescription As String = ""
             Dim hgVarType As RPC.RPCVariableType
@@ -416,7 +415,6 @@ Public Class frmMain
             For Each strKey In mHG.SystemVariables.Keys
 
                 Dim hgSysVar As SystemVariable = mHG.SystemVariables(strKey)
-                sName = hgSysVar.Name
                 hgVarType = hgSysVar.Type
                 sTypeDescription = ""
 

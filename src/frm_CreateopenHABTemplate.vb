@@ -42,7 +42,7 @@ Public Class frm_CreateopenHABTemplate
             templOH2x = ""
             Try
                 templOH2x = GetopenHABItemTemplatetext(mHGServer, DeviceID)
-                Dim deviceSerial As String = mHGServer.Devices.Item(DeviceID).SerialNumber.ToString
+                Dim deviceSerial As String = mHGServer.Devices.Item(DeviceID).SerialNumber
                 Dim deviceName As String = mHGServer.Devices.Item(DeviceID).Name
                 Dim deviceFamTypeString As String = GetDeviceTypeString(mHGServer, DeviceID)
                 Dim deviceTypeString As String = mHGServer.Devices.Item(DeviceID).TypeString

@@ -96,7 +96,6 @@ Public Class frm_DeviceEditChannels
             Dim ValueMin As String
             Dim ValueMax As String
 
-            Dim ValueDefault As String
             Dim Unit As String
             ' This stays empty if Direction matches none of the three cases.
             Dim channelDirection As String = ""
@@ -141,7 +140,6 @@ Public Class frm_DeviceEditChannels
                         ' Format uses the current culture, with group separators and one decimal.
                         ' Under en-US, 1234.56 shows as "1,234.6".
                         Wert = Format(tCurrentChannel.Config.Values(ConfigParameterID).DoubleValue, "#,##0.0") 'Wert
-                        ValueDefault = Format(tCurrentChannel.Config.Values(ConfigParameterID).DefaultDouble, "#,##0.0")
                         ValueMax = Format(tCurrentChannel.Config.Values(ConfigParameterID).MaxDouble, "#,##0.0")
                         ValueMin = Format(tCurrentChannel.Config.Values(ConfigParameterID).MinDouble, "#,##0.0")
 

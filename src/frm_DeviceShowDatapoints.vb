@@ -74,7 +74,6 @@ Public Class frm_DeviceShowDatapoints
         Dim ChanKey As String
         Dim ChanTyp As String
         Dim ChanRichtung As String
-        Dim ValDefault As String
         Dim ValName As String
         Dim ValTyp As String
         Dim ValWert As String
@@ -161,7 +160,6 @@ Public Class frm_DeviceShowDatapoints
                             ' culture. For example, 1234.56 shows as "1,234.6" in en-US and
                             ' "1.234,6" in de-DE.
                             ValWert = Format(.Channels.Item(ChanI).Variables.Values(ChanK).DoubleValue, "#,##0.0")
-                            ValDefault = Format(.Channels.Item(ChanI).Variables.Values(ChanK).DefaultDouble, "#,##0.0")
                             ChanMaxValue = Format(.Channels.Item(ChanI).Variables.Values(ChanK).MaxDouble, "#,##0.0")
                             ChanMinValue = Format(.Channels.Item(ChanI).Variables.Values(ChanK).MinDouble, "#,##0.0")
 
@@ -182,7 +180,7 @@ Public Class frm_DeviceShowDatapoints
                             ValTyp = "Liste"
                             ' The current IntegerValue is used as an index into ValueList, so it
                             ' must lie within that list.
-                            ValWert = CStr(.Channels.Item(ChanI).Variables.Values(ChanK).IntegerValue) & ": " & .Channels.Item(ChanI).Variables.Values(ChanK).ValueList(.Channels.Item(ChanI).Variables.Values(ChanK).IntegerValue)
+                            ValWert = .Channels.Item(ChanI).Variables.Values(ChanK).IntegerValue & ": " & .Channels.Item(ChanI).Variables.Values(ChanK).ValueList(.Channels.Item(ChanI).Variables.Values(ChanK).IntegerValue)
                             strEnumIDX = 0
                             ChanMinValue = ""
                             strEnumValues = .Channels.Item(ChanI).Variables.Values(ChanK).ValueList
@@ -335,10 +333,9 @@ Public Class frm_DeviceShowDatapoints
             retParameter = -1
             Exit Sub
         End If
-        Dim tmp As String = Eintrag.Name
         ' Part 1 of the key is the channel and part 2 is the variable index. If either part is
         ' missing or not a number, both outputs are set to -1.
-        Dim defInt() As String = tmp.Split("_"c)
+        Dim defInt() As String = Eintrag.Name.Split("_"c)
         ' Kanal
         Try
             retChannel = CInt(defInt(1))

@@ -54,16 +54,15 @@ Public Class Variable
             Case Else : Type = VariableType.typeAction
         End Select
         Writeable = (CInt(Homegear.Member(description, "OPERATIONS")) And 2) = 2
-        Dim min As Object = Homegear.Member(description, "MIN"), max As Object = Homegear.Member(description, "MAX"), def As Object = Homegear.Member(description, "DEFAULT")
-        MinDouble = Number(min) : MaxDouble = Number(max) : DefaultDouble = Number(def)
+        MinDouble = Number(Homegear.Member(description, "MIN")) : MaxDouble = Number(Homegear.Member(description, "MAX"))
         MinInteger = CInt(MinDouble) : MaxInteger = CInt(MaxDouble)
         Dim list = TryCast(Homegear.Member(description, "VALUE_LIST"), Object())
         ValueList = If(list Is Nothing, New String() {}, list.Select(Function(o) CStr(o)).ToArray())
     End Sub
 
-    ''' <summary>MIN, MAX and DEFAULT as a number; 0 when absent or not numeric (a STRING's default).</summary>
+    ''' <summary>MIN and MAX as a number; 0 when absent.</summary>
     Private Shared Function Number(ByVal value As Object) As Double
-        If value Is Nothing OrElse TypeOf value Is String Then Return 0
+        If value Is Nothing Then Return 0
         Return CDbl(value)
     End Function
 
@@ -123,5 +122,4 @@ Public Class Variable
     Public ReadOnly Property MaxInteger As Integer
     Public ReadOnly Property MinDouble As Double
     Public ReadOnly Property MaxDouble As Double
-    Public ReadOnly Property DefaultDouble As Double
 End Class
