@@ -46,6 +46,7 @@ Partial Class frm_CreateopenHABTemplate
         'cmdCopyToClipboard
         '
         Me.cmdCopyToClipboard.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.cmdCopyToClipboard.Enabled = False
         Me.cmdCopyToClipboard.ImeMode = System.Windows.Forms.ImeMode.NoControl
         Me.cmdCopyToClipboard.Location = New System.Drawing.Point(542, 272)
         Me.cmdCopyToClipboard.Name = "cmdCopyToClipboard"

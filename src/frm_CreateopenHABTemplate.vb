@@ -79,8 +79,6 @@ Public Class frm_CreateopenHABTemplate
         ' Moves the caret to the start so the first definition is visible after appending.
         tbTemplateText.Select(0, 0)
         tbTemplateText.ScrollToCaret()
-        ' Copying is only possible when there is text.
-        cmdCopyToClipboard.Enabled = Not (tbTemplateText.Text = "")
 
         If unknownTemplates.Count > 0 Then
             ' When every device lacks a template there is nothing to copy, so the dialog closes;
@@ -163,6 +161,11 @@ Public Class frm_CreateopenHABTemplate
     Private Sub frm_CreateopenHABTemplate_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         UpdateTemplateData()
 
+    End Sub
+
+    Private Sub tbTemplateText_TextChanged(sender As Object, e As EventArgs) Handles tbTemplateText.TextChanged
+        ' Copying is only possible when there is text.
+        cmdCopyToClipboard.Enabled = Not (tbTemplateText.Text = "")
     End Sub
 
     Private Sub cmdCopyToClipboard_Click(sender As Object, e As EventArgs) Handles cmdCopyToClipboard.Click
